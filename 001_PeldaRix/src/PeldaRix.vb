@@ -151,7 +151,7 @@ Public Class PeldaRix
     End Sub
 
     Public Sub Init()
-        m_Engine = New Tesseract.TesseractEngine(My.Application.Info.DirectoryPath & "\tessdata", "eng", Tesseract.EngineMode.Default)
+        m_Engine = New Tesseract.TesseractEngine(IO.Path.Combine(My.Application.Info.DirectoryPath, "tessdata"), "eng", Tesseract.EngineMode.Default)
         ' Restricts recognition to digits and hyphen, which is all the patterns accept.
         m_Engine.SetVariable("tessedit_char_whitelist", "0123456789-")
 
@@ -184,8 +184,8 @@ Public Class PeldaRix
         ClearItems()
         Me.Cursor = Cursors.WaitCursor
 
-        Dim strTempFilePath0 As String = My.Computer.FileSystem.SpecialDirectories.Temp & "\PeldaRix_0.png"
-        Dim strTempFilePath1 As String = My.Computer.FileSystem.SpecialDirectories.Temp & "\PeldaRix_1.png"
+        Dim strTempFilePath0 As String = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "PeldaRix_0.png")
+        Dim strTempFilePath1 As String = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "PeldaRix_1.png")
 
         ' The zones are the right quarter of the width and the top and bottom sixth of the height.
         ' Example: a 2000 x 3000 image gives two 500 x 500 crops.
@@ -218,6 +218,9 @@ Public Class PeldaRix
 
             bmp.Save(strTempFilePath0)
         End Using
+        Using oPage As Tesseract.Page = m_Engine.Process(Tesseract.Pix.LoadFromFile(strTempFilePath0))
+            strResult = oPage.GetText()
+        End Using
 
         Using bmp2 As New Bitmap(xToTake, yToTake, Imaging.PixelFormat.Format24bppRgb)
 
@@ -226,6 +229,9 @@ Public Class PeldaRix
             End Using
 
             bmp2.Save(strTempFilePath1)
+        End Using
+        Using oPage As Tesseract.Page = m_Engine.Process(Tesseract.Pix.LoadFromFile(strTempFilePath1))
+            strResult2 = oPage.GetText()
         End Using
 
         Dim lstResult As New List(Of String)

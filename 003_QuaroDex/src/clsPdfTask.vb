@@ -407,7 +407,7 @@ Public Class clsPdfTask
         End If
 
         Dim pstarti As New ProcessStartInfo
-        pstarti.FileName = My.Application.Info.DirectoryPath & "\scpdf.exe"
+        pstarti.FileName = IO.Path.Combine(My.Application.Info.DirectoryPath, "scpdf.exe")
         ' Quoted, so a folder path containing spaces reaches the tool as one argument.
         pstarti.Arguments = """" & strJobFolder & """"
         pstarti.CreateNoWindow = True

@@ -36,7 +36,7 @@ Public Class clsSaveToPdf
         ' LandatorPrint_00000012.jpg and the names sort in page order.
         For Each aBitmap As Bitmap In aListOfBitmaps
             '' construct the target file name
-            Dim strTargetName As String = My.Computer.FileSystem.SpecialDirectories.Temp + "\" + "LandatorPrint_" + iCnt.ToString.PadLeft(8, "0"c) + ".jpg"
+            Dim strTargetName As String = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "LandatorPrint_" + iCnt.ToString.PadLeft(8, "0"c) + ".jpg")
             Try
                 '' save the temp file
                 aBitmap.SetResolution(300, 300)

@@ -104,6 +104,8 @@ Public Class ctrlNumKeyboard
 
     Private Sub InitTextboxPanel()
         g_panel_textbox = New TableLayoutPanel
+        ' Mono's layout does not derive the columns from the column styles.
+        g_panel_textbox.ColumnCount = 4
         g_panel_textbox.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 25.0F))
         g_panel_textbox.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 25.0F))
         g_panel_textbox.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 25.0F))
@@ -582,6 +584,8 @@ Public Class ctrlNumKeyboard
     End Sub
 
     Private Sub ctrlNumKeyboard_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+        ' Autoscaling in InitializeComponent can resize the control before New has built the keypad.
+        If g_panel Is Nothing Then Exit Sub
         ' Field and key font sizes step with control height: below 230 use 8, below 260 use 10,
         ' below 350 use 14, otherwise 28.
         If Me.Height < 230 Then

@@ -306,7 +306,7 @@ Public Class CrlLandatorImageBox
                 'Binarize image
                 Dim strSourceFPN, strDestinationFPN As String
                 '
-                strSourceFPN = My.Computer.FileSystem.SpecialDirectories.Temp & "\" & Guid.NewGuid().ToString() & ".png"
+                strSourceFPN = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, Guid.NewGuid().ToString() & ".png")
                 ' A GUID keeps the temporary names unique per scan. The result file is the source
                 ' path with a suffix added.
                 strDestinationFPN = strSourceFPN & "_binarized.png"
@@ -354,7 +354,7 @@ Public Class CrlLandatorImageBox
                             mScanList_Secondary.Add(ms)
                             Dim iIndex As Integer = mScanList_Secondary.Count - 1
                             '
-                            mScanList.Add(bmp)
+                            mScanList.Add(CType(bmp.Clone(), Bitmap))
                             CrlImageList1.AddImage(bmp_convert, iIndex)
                             IB_MAIN.ZoomToFit()
                         End Using
@@ -684,7 +684,7 @@ Public Class CrlLandatorImageBox
             Dim _width_r As Integer = CInt(IB_MAIN.Image.Width * 0.3)
             Dim _height_r As Integer = CInt(_width_r * _factor_imagebox_H_W)
 
-            Dim _p As Point = IB_MAIN.PointToImage(New Point(_width - _width_r, _height - _height_r))
+            Dim _p As Point = New Point(_width - _width_r, _height - _height_r)
             Dim _rect As Rectangle = New Rectangle(_p.X, _p.Y, _width_r, _height_r)
             IB_MAIN.ZoomToRegion(_rect)
 

@@ -7,7 +7,7 @@ namespace SC_MVCAM1Lib
     [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate | System.Runtime.InteropServices.TypeLibTypeFlags.FControl)]
     [System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)]
     [System.Runtime.InteropServices.ComSourceInterfacesAttribute("SC_MVCAM1Lib._DSC_MVCam1Events\0\0")]
-    public class SC_MVCam1Class : SC_MVCAM1Lib._DSC_MVCam1, SC_MVCam1, _DSC_MVCam1Events_Event
+    public partial class SC_MVCam1Class : SC_MVCAM1Lib._DSC_MVCam1, SC_MVCam1, _DSC_MVCam1Events_Event
     {
         
         /// <summary>

@@ -1,4 +1,4 @@
-namespace ValreMex
+namespace SC_MVCAM1Lib
 {
     using System;
     using System.Collections;
