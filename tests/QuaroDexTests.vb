@@ -28,4 +28,49 @@ Public Class QuaroDexTests
         aKeypad.ProcessFormKeyPreview(New KeyEventArgs(Keys.Enter))
         Assert.Equal({"020-12345675"}, lstEntered)
     End Sub
+
+    <Fact>
+    Public Sub EnterStaysShutForAWrongCheckDigitOrAnUnlistedPrefixUnlessRelaxed()
+        Dim lstEntered As List(Of String) = Nothing
+        Dim aKeypad As QuaroDex.QuaroDex = NewKeypad(lstEntered)
+        Type(aKeypad, "02012345674")
+        aKeypad.ProcessFormKeyPreview(New KeyEventArgs(Keys.Enter))
+        aKeypad.SetText("", "")
+        Type(aKeypad, "99912345675")
+        aKeypad.ProcessFormKeyPreview(New KeyEventArgs(Keys.Enter))
+        Assert.Empty(lstEntered)
+
+        aKeypad.SetStrictAirlineCodeValidation(0)
+        aKeypad.SetText("999", "12345675")
+        aKeypad.ProcessFormKeyPreview(New KeyEventArgs(Keys.Enter))
+        Assert.Equal({"999-12345675"}, lstEntered)
+    End Sub
+
+    <Fact>
+    Public Sub AnAirlineButtonPutsItsCodeIntoThePrefix()
+        Dim lstEntered As List(Of String) = Nothing
+        Dim aKeypad As QuaroDex.QuaroDex = NewKeypad(lstEntered)
+        Dim aButton As QuaroDex.ctrlAirlineKeyboardButton = FindAll(Of QuaroDex.ctrlAirlineKeyboardButton)(aKeypad).Single(Function(b) b.Controls.Find("Label1", False)(0).Text = "057")
+
+        ClickOn(aButton.Controls.Find("Label2", False)(0))
+        Type(aKeypad, "12345675")
+        aKeypad.ProcessFormKeyPreview(New KeyEventArgs(Keys.Enter))
+
+        Assert.Equal({"057-12345675"}, lstEntered)
+        Assert.Equal("Air France", aKeypad.GetAirlineNameByCode("057"))
+    End Sub
+
+    <Fact>
+    Public Sub ALockedAirlineFixesThePrefix()
+        Dim lstEntered As List(Of String) = Nothing
+        Dim aKeypad As QuaroDex.QuaroDex = NewKeypad(lstEntered)
+        aKeypad.LockAirline("020")
+
+        aKeypad.SetText("057", "")
+        Type(aKeypad, "12345675")
+        aKeypad.ProcessFormKeyPreview(New KeyEventArgs(Keys.Enter))
+
+        Assert.Equal({"020-12345675"}, lstEntered)
+        Assert.Empty(FindAll(Of QuaroDex.ctrlAirlineKeyboardButton)(aKeypad))
+    End Sub
 End Class

@@ -1,3 +1,5 @@
+Imports System.Net
+Imports System.Net.Sockets
 Imports System.Reflection
 Imports System.Threading
 
@@ -59,18 +61,25 @@ Friend Module TestSupport
         Return lstFound
     End Function
 
-    Public Function GetField(ByVal aObject As Object, ByVal strName As String) As Object
-        Return aObject.GetType().GetField(strName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(aObject)
+    ''' <summary>
+    ''' A member that the tests cannot reach otherwise: a private field or a Friend property.
+    ''' </summary>
+    Public Function GetMember(ByVal aObject As Object, ByVal strName As String) As Object
+        Dim eFlags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+        Dim aProperty As PropertyInfo = aObject.GetType().GetProperty(strName, eFlags)
+        If aProperty IsNot Nothing Then Return aProperty.GetValue(aObject)
+        Return aObject.GetType().GetField(strName, eFlags).GetValue(aObject)
     End Function
 
     ''' <summary>
-    ''' Once a dialog of type T opens (its ShowDialog blocks the caller), runs the answer on it.
+    ''' Once a dialog of type T (with the caption, if one is given) opens, runs the answer on it; the
+    ''' dialog's ShowDialog blocks the caller meanwhile.
     ''' </summary>
-    Public Sub AnswerDialog(Of T As Form)(ByVal aAnswer As Action(Of T))
+    Public Sub AnswerDialog(Of T As Form)(ByVal aAnswer As Action(Of T), Optional ByVal strCaption As String = Nothing)
         Dim aTimer As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler aTimer.Tick, Sub()
                                     For Each aForm As Form In Application.OpenForms
-                                        If TypeOf aForm Is T AndAlso aForm.Visible Then
+                                        If TypeOf aForm Is T AndAlso aForm.Visible AndAlso (strCaption Is Nothing OrElse aForm.Text = strCaption) Then
                                             aTimer.Stop()
                                             aAnswer(CType(aForm, T))
                                             Exit For
@@ -79,4 +88,52 @@ Friend Module TestSupport
                                 End Sub
         aTimer.Start()
     End Sub
+
+    ''' <summary>
+    ''' A local SMTP server for one mail: it accepts every command and keeps the message text.
+    ''' </summary>
+    Public Class SmtpListener
+        Private m_aListener As New TcpListener(IPAddress.Loopback, 0)
+        Public Message As String
+
+        Public Sub New()
+            m_aListener.Start()
+            m_aListener.BeginAcceptTcpClient(AddressOf Serve, Nothing)
+        End Sub
+
+        Public ReadOnly Property Port As Integer
+            Get
+                Return CType(m_aListener.LocalEndpoint, IPEndPoint).Port
+            End Get
+        End Property
+
+        Private Sub Serve(ByVal aResult As IAsyncResult)
+            Using aClient As TcpClient = m_aListener.EndAcceptTcpClient(aResult), aStream As NetworkStream = aClient.GetStream()
+                Dim aReader As New StreamReader(aStream)
+                Dim aWriter As New StreamWriter(aStream) With {.AutoFlush = True, .NewLine = vbCrLf}
+                aWriter.WriteLine("220 localhost")
+                Dim strLine As String = aReader.ReadLine()
+                While strLine IsNot Nothing
+                    If strLine.ToUpper() = "DATA" Then
+                        aWriter.WriteLine("354 go on")
+                        Dim aText As New Text.StringBuilder
+                        strLine = aReader.ReadLine()
+                        While strLine <> "."
+                            aText.AppendLine(strLine)
+                            strLine = aReader.ReadLine()
+                        End While
+                        Message = aText.ToString()
+                        aWriter.WriteLine("250 kept")
+                    ElseIf strLine.ToUpper() = "QUIT" Then
+                        aWriter.WriteLine("221 bye")
+                        Exit While
+                    Else
+                        aWriter.WriteLine("250 ok")
+                    End If
+                    strLine = aReader.ReadLine()
+                End While
+            End Using
+            m_aListener.Stop()
+        End Sub
+    End Class
 End Module

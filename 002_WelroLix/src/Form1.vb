@@ -702,7 +702,8 @@ Public Class Form1
                 ' The temp file is attached and deleted after sending; the copy in the target
                 ' folder stays.
                 oMailData.AddAttachment(strTempPath)
-                oMailData.SMTPPort = CInt(m_ProgramData.SMTPPort)
+                ' Val, for the port is empty while no mail is set up; SendMailWithAttachment then skips it.
+                oMailData.SMTPPort = Val(m_ProgramData.SMTPPort)
                 If m_ProgramData.UseSSL = "1" Then
                     oMailData.UseSSL = True
                 Else
