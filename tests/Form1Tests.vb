@@ -95,6 +95,21 @@ Public Class Form1Tests
         Assert.Equal(iPagesLeft, ImageBox().mScanList.Count)
     End Sub
 
+    <Theory>
+    <InlineData(-1, -1, -1, -1, 337, 452)>
+    <InlineData(10, 20, 110, 220, 100, 200)>
+    Public Sub ManualSelectionScansTheSetAreaOrThePresetOfTheCalibrationType(ByVal iLeft As Integer, ByVal iTop As Integer, ByVal iRight As Integer, ByVal iBottom As Integer, ByVal iWidth As Integer, ByVal iHeight As Integer)
+        Dim aSettings As New clsProgramData With {.ManualSelectionMode = "1", .ManualSelectionLeft = iLeft.ToString(), .ManualSelectionTop = iTop.ToString(), .ManualSelectionRight = iRight.ToString(), .ManualSelectionBottom = iBottom.ToString()}
+        aSettings.WriteToXML()
+        AddPage()
+        StartForm1()
+        Pump(1500)
+
+        ImageBox().TriggerScan()
+
+        Assert.Equal(New Size(iWidth, iHeight), Assert.Single(ImageBox().mScanList).Size)
+    End Sub
+
     Private Sub AddPage()
         Using aPage As New Bitmap(600, 840)
             Using g As Graphics = Graphics.FromImage(aPage)
