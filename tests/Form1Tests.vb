@@ -103,7 +103,8 @@ Public Class Form1Tests
         aSettings.WriteToXML()
         AddPage()
         StartForm1()
-        Pump(1500)
+        ' Form1 sets the selection a second after the image box is up.
+        Pump(2000)
 
         ImageBox().TriggerScan()
 

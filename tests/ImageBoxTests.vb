@@ -90,9 +90,12 @@ Public Class ImageBoxTests
         Return FindAll(Of Cyotek.Windows.Forms.ImageBox)(aBox).Single()
     End Function
 
-    Private Sub Press(ByVal aThumbnail As PictureBox, ByVal iMilliseconds As Integer)
+    ''' <summary>
+    ''' A press that is held until the thumbnail turns red, or only a click.
+    ''' </summary>
+    Private Sub Press(ByVal aThumbnail As PictureBox, ByVal bLong As Boolean)
         Raise(aThumbnail, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-        Pump(iMilliseconds)
+        If bLong Then Assert.True(PumpUntil(Function() aThumbnail.Parent.BackColor = Color.Red, 10000))
         Raise(aThumbnail, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
     End Sub
 
@@ -106,7 +109,7 @@ Public Class ImageBoxTests
         aBox.TriggerScan()
         Assert.Equal(New Size(200, 100), View(aBox).Image.Size)
 
-        Press(Thumbnails(aBox)(0), 0)
+        Press(Thumbnails(aBox)(0), False)
 
         Assert.Equal(New Size(300, 420), View(aBox).Image.Size)
     End Sub
@@ -125,7 +128,7 @@ Public Class ImageBoxTests
         AddHandler aBox.ScanDeleted, Sub() iDeleted += 1
 
         AnswerDialog(Of frmDeleteScan)(Sub(aDialog) CType(aDialog.Controls.Find(strAnswer, True).Single(), Button).PerformClick())
-        Press(Thumbnails(aBox)(0), 2500)
+        Press(Thumbnails(aBox)(0), True)
 
         Assert.Equal(iPagesLeft, aBox.mScanList.Count)
         Assert.Equal(iPagesLeft, aBox.mScanList_Secondary.Count)

@@ -218,7 +218,7 @@ Public Class PeldaRix
 
             bmp.Save(strTempFilePath0)
         End Using
-        Using oPage As Tesseract.Page = m_Engine.Process(Tesseract.Pix.LoadFromFile(strTempFilePath0))
+        Using oPix As Tesseract.Pix = Tesseract.Pix.LoadFromFile(strTempFilePath0), oPage As Tesseract.Page = m_Engine.Process(oPix)
             strResult = oPage.GetText()
         End Using
 
@@ -230,7 +230,7 @@ Public Class PeldaRix
 
             bmp2.Save(strTempFilePath1)
         End Using
-        Using oPage As Tesseract.Page = m_Engine.Process(Tesseract.Pix.LoadFromFile(strTempFilePath1))
+        Using oPix As Tesseract.Pix = Tesseract.Pix.LoadFromFile(strTempFilePath1), oPage As Tesseract.Page = m_Engine.Process(oPix)
             strResult2 = oPage.GetText()
         End Using
 
