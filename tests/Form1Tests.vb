@@ -112,12 +112,7 @@ Public Class Form1Tests
     End Sub
 
     Private Sub AddPage()
-        Using aPage As New Bitmap(600, 840)
-            Using g As Graphics = Graphics.FromImage(aPage)
-                g.Clear(Color.White)
-            End Using
-            aPage.Save(Path.Combine(m_strFrames, "page.png"))
-        End Using
+        AddFrame(m_strFrames, "page.png", 600, 840)
     End Sub
 
     ''' <summary>

@@ -1,4 +1,3 @@
-Imports System.Drawing.Imaging
 Imports LandatorImageBoxLib
 
 ''' <summary>
@@ -15,19 +14,6 @@ Public Class ImageBoxTests
         Environment.SetEnvironmentVariable("CAMERA_FRAME_FOLDER", m_strFrames)
     End Sub
 
-    ''' <summary>
-    ''' A white page with a black bar, of the given size, as the camera's next frame.
-    ''' </summary>
-    Private Sub AddFrame(ByVal strName As String, ByVal iWidth As Integer, ByVal iHeight As Integer)
-        Using aPage As New Bitmap(iWidth, iHeight)
-            Using g As Graphics = Graphics.FromImage(aPage)
-                g.Clear(Color.White)
-                g.FillRectangle(Brushes.DarkGray, 10, 10, iWidth \ 2, iHeight \ 4)
-            End Using
-            aPage.Save(Path.Combine(m_strFrames, strName), ImageFormat.Png)
-        End Using
-    End Sub
-
     Private Function ShowBox() As CrlLandatorImageBox
         m_aBox = New CrlLandatorImageBox With {.Dock = DockStyle.Fill}
         m_aForm.Controls.Add(m_aBox)
@@ -38,9 +24,22 @@ Public Class ImageBoxTests
         Return m_aBox
     End Function
 
+    ''' <summary>
+    ''' Scans a 300 x 420 and a 200 x 100 page; the trigger between them only returns to the preview.
+    ''' </summary>
+    Private Function ScanTwoPages() As CrlLandatorImageBox
+        AddFrame(m_strFrames, "a.png", 300, 420)
+        AddFrame(m_strFrames, "b.png", 200, 100)
+        Dim aBox As CrlLandatorImageBox = ShowBox()
+        aBox.TriggerScan()
+        aBox.TriggerScan()
+        aBox.TriggerScan()
+        Return aBox
+    End Function
+
     <Fact>
     Public Sub ScanKeepsTheFrameAsBlackAndWhitePage()
-        AddFrame("a.png", 300, 420)
+        AddFrame(m_strFrames, "a.png", 300, 420)
         Dim aBox As CrlLandatorImageBox = ShowBox()
         Dim lstEvents As New List(Of String)
         AddHandler aBox.StartScan, Sub() lstEvents.Add("StartScan")
@@ -64,12 +63,12 @@ Public Class ImageBoxTests
 
     <Fact>
     Public Sub CameraRulesNewObjectsDisabledScanAndManualSelection()
-        AddFrame("a.png", 300, 420)
+        AddFrame(m_strFrames, "a.png", 300, 420)
         Dim aBox As CrlLandatorImageBox = ShowBox()
         Dim lstObjects As New List(Of Integer)
         AddHandler aBox.NewObjectDetected, Sub(iStatus, iCorners, iCounter) lstObjects.Add(iCounter)
 
-        AddFrame("b.png", 200, 100)
+        AddFrame(m_strFrames, "b.png", 200, 100)
         Assert.True(PumpUntil(Function() lstObjects.Count = 1))
 
         aBox.SetScanButtonEnabled(False)
@@ -101,12 +100,7 @@ Public Class ImageBoxTests
 
     <Fact>
     Public Sub ClickOnAThumbnailShowsThatScan()
-        AddFrame("a.png", 300, 420)
-        AddFrame("b.png", 200, 100)
-        Dim aBox As CrlLandatorImageBox = ShowBox()
-        aBox.TriggerScan()
-        aBox.TriggerScan()
-        aBox.TriggerScan()
+        Dim aBox As CrlLandatorImageBox = ScanTwoPages()
         Assert.Equal(New Size(200, 100), View(aBox).Image.Size)
 
         Press(Thumbnails(aBox)(0), False)
@@ -118,12 +112,7 @@ Public Class ImageBoxTests
     <InlineData("ButtonOk", 1)>
     <InlineData("ButtonCancel", 2)>
     Public Sub LongPressAsksAndDeletesTheScanOnlyWhenConfirmed(ByVal strAnswer As String, ByVal iPagesLeft As Integer)
-        AddFrame("a.png", 300, 420)
-        AddFrame("b.png", 200, 100)
-        Dim aBox As CrlLandatorImageBox = ShowBox()
-        aBox.TriggerScan()
-        aBox.TriggerScan()
-        aBox.TriggerScan()
+        Dim aBox As CrlLandatorImageBox = ScanTwoPages()
         Dim iDeleted As Integer = 0
         AddHandler aBox.ScanDeleted, Sub() iDeleted += 1
 
@@ -138,7 +127,7 @@ Public Class ImageBoxTests
 
     <Fact>
     Public Sub ZoomToRightBottomCornerShowsTheBottomRightOfTheScan()
-        AddFrame("a.png", 300, 420)
+        AddFrame(m_strFrames, "a.png", 300, 420)
         Dim aBox As CrlLandatorImageBox = ShowBox()
         aBox.TriggerScan()
 
@@ -157,12 +146,7 @@ Public Class ImageBoxTests
     Public Sub PrintSpoolsTheScannedPages()
         Dim strSpool As String = NewFolder()
         Environment.SetEnvironmentVariable("SCPDF_SPOOL_FOLDER", strSpool)
-        AddFrame("a.png", 300, 420)
-        AddFrame("b.png", 200, 100)
-        Dim aBox As CrlLandatorImageBox = ShowBox()
-        aBox.TriggerScan()
-        aBox.TriggerScan()
-        aBox.TriggerScan()
+        Dim aBox As CrlLandatorImageBox = ScanTwoPages()
 
         Assert.Equal(0, New QuaroDex.QuaroDex().Print(aBox.mScanList, ""))
 

@@ -22,7 +22,7 @@ Public Class PeldaRixTests
     ''' <summary>
     ''' A white page with the text at the top right, where the number usually is.
     ''' </summary>
-    Private Function NewPage(ByVal strText As String) As Bitmap
+    Private Function NewNumberPage(ByVal strText As String) As Bitmap
         Dim aPage As New Bitmap(1600, 2400, Imaging.PixelFormat.Format24bppRgb)
         Using g As Graphics = Graphics.FromImage(aPage), aFont As New Font("DejaVu Sans", 36, GraphicsUnit.Pixel)
             g.Clear(Color.White)
@@ -39,7 +39,7 @@ Public Class PeldaRixTests
     Public Sub ANumberAtTheTopRightIsSuggestedAndInserted()
         Dim aRecognizer As PeldaRix.PeldaRix = NewRecognizer(New List(Of String) From {"057", "020"})
 
-        aRecognizer.ProcessItem(NewPage("020-1234 5675"))
+        aRecognizer.ProcessItem(NewNumberPage("020-1234 5675"))
 
         Assert.Equal({"020 - 12345675"}, Suggestions(aRecognizer))
         Assert.Equal({"020|12345675"}, m_lstSelected)
@@ -49,11 +49,11 @@ Public Class PeldaRixTests
     Public Sub APageWithoutANumberOrWithAnUnlistedPrefixShowsNothingFound()
         Dim aRecognizer As PeldaRix.PeldaRix = NewRecognizer(New List(Of String) From {"057"})
 
-        aRecognizer.ProcessItem(NewPage("Air Waybill"))
+        aRecognizer.ProcessItem(NewNumberPage("Air Waybill"))
         Dim aNothingFound As Control = Assert.Single(aRecognizer.Controls.Find("FLP_MainPanel", True)(0).Controls.Cast(Of Control))
         Assert.Equal("nothing found", aNothingFound.Text)
 
-        aRecognizer.ProcessItem(NewPage("020-1234 5675"))
+        aRecognizer.ProcessItem(NewNumberPage("020-1234 5675"))
         Assert.Empty(Suggestions(aRecognizer))
 
         Assert.Empty(m_lstSelected)
@@ -64,11 +64,11 @@ Public Class PeldaRixTests
     Public Sub AMisread089DigitIsFoundThroughItsVariantUnlessOnlyCandidatesArePrechecked()
         ' 4192136 mod 7 is 2, not 3; as 4102136 (9 read for 0) it is 3.
         Dim aRecognizer As PeldaRix.PeldaRix = NewRecognizer(New List(Of String) From {"020"})
-        aRecognizer.ProcessItem(NewPage("020-4192 1363"))
+        aRecognizer.ProcessItem(NewNumberPage("020-4192 1363"))
         Assert.Equal({"020 - 41021363"}, Suggestions(aRecognizer))
 
         Dim aPrechecking As PeldaRix.PeldaRix = NewRecognizer(New List(Of String) From {"020"}, "1")
-        aPrechecking.ProcessItem(NewPage("020-4192 1363"))
+        aPrechecking.ProcessItem(NewNumberPage("020-4192 1363"))
         Assert.Empty(Suggestions(aPrechecking))
     End Sub
 End Class

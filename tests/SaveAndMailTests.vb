@@ -10,13 +10,9 @@ Public Class SaveAndMailTests
     ''' <summary>
     ''' A page as the image box keeps it: a TIFF in a stream.
     ''' </summary>
-    Private Function NewPage(ByVal iWidth As Integer, ByVal iHeight As Integer) As MemoryStream
+    Private Function NewTiffPage(ByVal iWidth As Integer, ByVal iHeight As Integer) As MemoryStream
         Dim msPage As New MemoryStream
-        Using aPage As New Bitmap(iWidth, iHeight)
-            Using g As Graphics = Graphics.FromImage(aPage)
-                g.Clear(Color.White)
-                g.FillRectangle(Brushes.Black, 5, 5, iWidth \ 3, iHeight \ 3)
-            End Using
+        Using aPage As Bitmap = TestSupport.NewPage(iWidth, iHeight)
             aPage.Save(msPage, ImageFormat.Tiff)
         End Using
         Return msPage
@@ -29,7 +25,7 @@ Public Class SaveAndMailTests
     <Fact>
     Public Sub PagesBecomeOnePdfAndASecondSaveOfTheSameNameIsCounted()
         Dim strFolder As String = NewFolder()
-        Dim lstPages As New List(Of MemoryStream) From {NewPage(300, 420), NewPage(420, 300), NewPage(200, 100)}
+        Dim lstPages As New List(Of MemoryStream) From {NewTiffPage(300, 420), NewTiffPage(420, 300), NewTiffPage(200, 100)}
         ' Form1 joins the names with a backslash.
         Dim strTarget As String = strFolder & "\" & "020-12345675_20261216_101010.pdf"
 

@@ -26,6 +26,27 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
+    ''' A white page with a dark bar at its top left, away from where the number is read.
+    ''' </summary>
+    Public Function NewPage(ByVal iWidth As Integer, ByVal iHeight As Integer) As Bitmap
+        Dim aPage As New Bitmap(iWidth, iHeight)
+        Using g As Graphics = Graphics.FromImage(aPage)
+            g.Clear(Color.White)
+            g.FillRectangle(Brushes.DarkGray, 10, 10, iWidth \ 2, iHeight \ 4)
+        End Using
+        Return aPage
+    End Function
+
+    ''' <summary>
+    ''' Puts a page into the camera stand-in's frame folder.
+    ''' </summary>
+    Public Sub AddFrame(ByVal strFolder As String, ByVal strName As String, ByVal iWidth As Integer, ByVal iHeight As Integer)
+        Using aPage As Bitmap = NewPage(iWidth, iHeight)
+            aPage.Save(Path.Combine(strFolder, strName), Imaging.ImageFormat.Png)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Runs the message loop until the condition holds or the time is up; returns the condition.
     ''' </summary>
     Public Function PumpUntil(ByVal fCondition As Func(Of Boolean), Optional ByVal iMilliseconds As Integer = 5000) As Boolean

@@ -25,8 +25,9 @@ Module scpdf
             lstOptions.Add(xOption.InnerText)
         Next
 
+        Dim strTask As String = xJob.SelectSingleNode("Task").InnerText
         Try
-            Select Case xJob.SelectSingleNode("Task").InnerText
+            Select Case strTask
                 Case "multimergefromtiff"
                     WritePdf(lstFiles, Path.Combine(xJob.SelectSingleNode("TargetFolder").InnerText, xJob.SelectSingleNode("TargetFilename").InnerText))
                 Case "multimergefromtiffandprint"
@@ -42,7 +43,7 @@ Module scpdf
                     Dim strPrinter As String = If(lstOptions(0).Length > 0, lstOptions(0), "default printer")
                     WritePdf(lstPages, Path.Combine(strSpool, strPrinter & " - " & Path.GetFileName(args(0).Replace("\", "/")) & ".pdf"))
                 Case Else
-                    Throw New NotSupportedException("Unknown task " & xJob.SelectSingleNode("Task").InnerText)
+                    Throw New NotSupportedException("Unknown task " & strTask)
             End Select
             xJob.SelectSingleNode("ErrorCode").InnerText = "0"
         Catch ex As Exception
