@@ -147,6 +147,8 @@ Public Class Form1Tests
         Assert.Contains(Path.GetFileName(strPdf), aListener.Message)
         Assert.Equal("[Lufthansa Cargo] Datei wurde erfolgreich gespeichert.", StatusText())
         Assert.Empty(ImageBox().mScanList)
+        ' The closed dialog gives the main window back for the next capture.
+        Assert.True(m_aForm.Enabled)
     End Sub
 
     <Fact>

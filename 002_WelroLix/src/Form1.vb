@@ -590,7 +590,7 @@ Public Class Form1
             m_QuaroDex.SetText("", "")
         End If
 
-        ' Blocks until the user closes the dialog or Handle_TextEntered hides it after a save
+        ' Blocks until the user or Handle_TextEntered closes the dialog after a save
         ' attempt. The position is then stored so the next dialog opens in the same place.
         m_InputBox.ShowDialog()
 
@@ -748,9 +748,9 @@ Public Class Form1
             Me.Label1.Text = m_clsLanguage.GetText("Main_SaveCompletedWithErrors", "Fehler beim Speichern. Datei wurde nicht gespeichert.")
             Me.Label1.Refresh()
         End If
-        ' Hiding the modal dialog ends ShowDialog in Button1_Click, after success and failure
-        ' alike.
-        m_InputBox.Hide()
+        ' Closing the modal dialog ends ShowDialog in Button1_Click, after success and failure
+        ' alike, and enables the main window again.
+        m_InputBox.Close()
 
     End Sub
 
