@@ -152,6 +152,31 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub AThreeCharacterTextIsSavedShortenedAndReportedWithoutAnAirline()
+        Dim strTarget As String = NewFolder()
+        Dim aSettings As New clsProgramData With {.TargetPath = strTarget}
+        aSettings.WriteToXML()
+        AddPage()
+        StartForm1()
+        ImageBox().TriggerScan()
+        Dim aError As Exception = Nothing
+        ' The keypad hands on "12-" for a two-character prefix and an empty serial.
+        AnswerDialog(Of MetroFramework.Forms.MetroForm)(Sub(aInput)
+                                                            Try
+                                                                GetType(Form1).GetMethod("Handle_TextEntered", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_aForm, New Object() {"12-"})
+                                                            Catch ex As TargetInvocationException
+                                                                aError = ex.InnerException
+                                                                aInput.Close()
+                                                            End Try
+                                                        End Sub, "SPEICHERN")
+        ClickOn(CType(GetMember(m_aForm, "Button1"), Button))
+
+        Assert.Null(aError)
+        Assert.Matches("^12_\d{8}_\d{6}\.pdf$", Path.GetFileName(Assert.Single(Directory.GetFiles(strTarget))))
+        Assert.Equal("[] Datei wurde erfolgreich gespeichert.", StatusText())
+    End Sub
+
+    <Fact>
     Public Sub WithDangerousGoodsOnAndNoMailSetTheSavedFileIsMarked()
         Dim strTarget As String = NewFolder()
         Dim aSettings As New clsProgramData With {.TargetPath = strTarget, .ButtonDangerousGoods = "1"}

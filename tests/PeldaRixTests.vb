@@ -35,11 +35,13 @@ Public Class PeldaRixTests
         Return FindAll(Of PeldaRix.ctrlRecognizeItem)(aRecognizer).Select(Function(i) i.GetButtonText()).ToList()
     End Function
 
-    <Fact>
-    Public Sub ANumberAtTheTopRightIsSuggestedAndInserted()
+    <Theory>
+    <InlineData("020-1234 5675")>
+    <InlineData("02012345675")>
+    Public Sub ANumberAtTheTopRightIsSuggestedAndInserted(ByVal strNumber As String)
         Dim aRecognizer As PeldaRix.PeldaRix = NewRecognizer(New List(Of String) From {"057", "020"})
 
-        aRecognizer.ProcessItem(NewNumberPage("020-1234 5675"))
+        aRecognizer.ProcessItem(NewNumberPage(strNumber))
 
         Assert.Equal({"020 - 12345675"}, Suggestions(aRecognizer))
         Assert.Equal({"020|12345675"}, m_lstSelected)

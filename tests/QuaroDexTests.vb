@@ -38,6 +38,9 @@ Public Class QuaroDexTests
         aKeypad.SetText("", "")
         Type(aKeypad, "99912345675")
         aKeypad.ProcessFormKeyPreview(New KeyEventArgs(Keys.Enter))
+        ' As OCR may propose it, with a letter O read for the last 0.
+        aKeypad.SetText("020", "1234567O")
+        aKeypad.ProcessFormKeyPreview(New KeyEventArgs(Keys.Enter))
         Assert.Empty(lstEntered)
 
         aKeypad.SetStrictAirlineCodeValidation(0)

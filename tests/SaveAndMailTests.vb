@@ -35,6 +35,13 @@ Public Class SaveAndMailTests
         Assert.Equal({"020-12345675_20261216_101010.pdf", "020-12345675_20261216_101010_0000.pdf"}, Directory.GetFiles(strFolder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
         Assert.Equal(3, PageCount(Path.Combine(strFolder, "020-12345675_20261216_101010.pdf")))
         Assert.Equal(3, PageCount(Path.Combine(strFolder, "020-12345675_20261216_101010_0000.pdf")))
+
+        ' An upper-case extension is counted too.
+        Dim strUpper As String = strFolder & "\" & "SCAN.PDF"
+        Assert.Equal(0, New QuaroDex.QuaroDex().SaveToPDF(lstPages, strUpper))
+        Dim aCountedSave As Task(Of Integer) = Task.Run(Function() New clsSaveToPdf().SaveMultipleToPDF(lstPages, strUpper))
+        Assert.True(aCountedSave.Wait(60000))
+        Assert.Equal(3, PageCount(Path.Combine(strFolder, "SCAN_0000.pdf")))
     End Sub
 
     <Fact>

@@ -402,9 +402,9 @@ Public Class PeldaRix
         Dim tokens() As String = aText.Split(New Char() {vbLf})
 
         For Each s As String In tokens
-            ' Lines shorter than 12 characters after trimming are skipped, so a bare 11-digit line
-            ' never reaches the rx11 check.
-            If s.Trim.Length >= 12 Then
+            ' Lines shorter than 11 characters after trimming are skipped; a bare 11-digit line is
+            ' the shortest that a pattern, rx11, can match.
+            If s.Trim.Length >= 11 Then
 
                 ' The patterns overlap, so one text can be added several times. ProcessItem
                 ' removes the duplicates.

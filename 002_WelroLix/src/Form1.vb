@@ -199,6 +199,7 @@ Public Class Form1
             Using bmGraphics As Graphics = Graphics.FromImage(oBitmap)
                 bmGraphics.FillRectangle(linearBrush, New Rectangle(0, 0, 200, 10))
             End Using
+            linearBrush.Dispose()
             ' Clone is needed because oBitmap is disposed at the end of the Using block.
             Panel1.BackgroundImage = oBitmap.Clone
             Panel1.BackgroundImageLayout = ImageLayout.Stretch
@@ -731,8 +732,9 @@ Public Class Form1
                 End Try
 
                 Dim strAirlineCode As String
-                ' The airline code is the first three characters of the entered text.
-                strAirlineCode = strText.Substring(0, 3)
+                ' The airline code is the first three characters of the entered text, or all of a
+                ' shorter one.
+                strAirlineCode = strText.Substring(0, Math.Min(3, strText.Length))
                 Me.Label1.Text = "[" & m_QuaroDex.GetAirlineNameByCode(strAirlineCode) & "] " & m_clsLanguage.GetText("Main_SaveCompletedSuccessfully", "Datei wurde erfolgreich gespeichert.")
                 Me.Label1.Refresh()
                 ' ClearAll(False) keeps the success text. This timer replaces it with the ready

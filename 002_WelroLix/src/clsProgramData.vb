@@ -686,6 +686,9 @@ Public Class clsProgramData
         ' lock so two callers cannot both write the same change.
         SyncLock m_oLock
             If m_bDirty Then
+                ' Cleared before the values are read, so a setter that runs meanwhile marks the
+                ' settings dirty again and its value is written by the next call.
+                m_bDirty = False
                 Dim xDoc As XmlDocument = New XmlDocument()
                 Dim xMain As XmlNode = xDoc.CreateElement("ProgramData")
 
@@ -728,10 +731,13 @@ Public Class clsProgramData
                 ' The root is attached after its children are filled in; the saved file holds this
                 ' single ProgramData element with one child per setting.
                 xDoc.AppendChild(xMain)
-                xDoc.Save(Environment.GetEnvironmentVariable("APPDATA") & "\WelroLix\ProgramData.xml")
-                ' The flag is cleared only after Save returns; if Save throws, it stays True and
-                ' the next WriteToXML call tries again.
-                m_bDirty = False
+                Try
+                    xDoc.Save(Environment.GetEnvironmentVariable("APPDATA") & "\WelroLix\ProgramData.xml")
+                Catch
+                    ' If Save throws, the flag is set again and the next WriteToXML call tries again.
+                    m_bDirty = True
+                    Throw
+                End Try
             End If
         End SyncLock
     End Sub

@@ -47,6 +47,10 @@ Public Class clsAirlineData
         Dim xnAirlineInsertText As XmlNode
         Dim xnAirlineBitmap As XmlNode
 
+        ' The old entries' bitmaps are freed before the list is replaced.
+        For Each aOldEntry As clsAirline In m_lstAirlines
+            If aOldEntry.AirlineBitmap IsNot Nothing Then aOldEntry.AirlineBitmap.Dispose()
+        Next
         m_lstAirlines.Clear()
         xd = New XmlDocument
         xd.XmlResolver = Nothing
@@ -77,7 +81,7 @@ Public Class clsAirlineData
                     ' blocks end.
                     Using ms As New MemoryStream(Convert.FromBase64String(bstr))
                         Using bmp As New Bitmap(ms)
-                            newEntry.AirlineBitmap = CType(bmp.Clone, Bitmap)
+                            newEntry.AirlineBitmap = bmp
                         End Using
                     End Using
                 End If

@@ -415,6 +415,7 @@ Public Class clsPdfTask
         p = Process.Start(pstarti)
         ' Blocks the calling thread until the tool exits.
         p.WaitForExit()
+        p.Dispose()
 
         ' The tool writes its results and errors back into the same job.xml. Clearing first makes
         ' the reloaded lists replace the old ones, since Load only appends.

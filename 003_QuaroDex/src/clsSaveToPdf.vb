@@ -109,7 +109,7 @@ End_Label:
     Public Function SaveMultipleToPDF(ByRef aListOfBitmaps As List(Of MemoryStream), strPDFFilename As String) As Integer
         '' first delete all temp scanned files
         Dim iReturnCode As Integer = -1
-        For Each strFile As String In Directory.GetFiles(My.Computer.FileSystem.SpecialDirectories.Temp, "LandatorSaveToPDF_*.jpg")
+        For Each strFile As String In Directory.GetFiles(My.Computer.FileSystem.SpecialDirectories.Temp, "LandatorSaveToPDF_*.tif")
             Try
                 File.Delete(strFile)
             Catch ex As Exception
@@ -122,9 +122,11 @@ End_Label:
         Dim iCnt As Integer = 1
         Dim aLibTiff As New clsLibTiffNet
         For Each aMemoryStream As MemoryStream In aListOfBitmaps
-            Dim aBitmap As New Bitmap(aMemoryStream)
+            Dim aBitmap As Bitmap = Nothing
             '' construct the target file name
             Try
+                ' Built inside the Try, so a stream that holds no image gives -2.
+                aBitmap = New Bitmap(aMemoryStream)
                 ' This bitmap is built from the stream, so the resolution change does not touch
                 ' the caller's data.
                 aBitmap.SetResolution(300, 300)
@@ -157,12 +159,13 @@ End_Label:
 
             '' filename check
             Dim iCounter As Integer = 0
-            ' If scan.pdf and scan_0000.pdf already exist, the loop ends at scan_0001.pdf.
-            Dim strPtf As String = strPDFFilename.Replace(".pdf", "_" + iCounter.ToString().PadLeft(4, "0"c) + ".pdf")
+            ' If scan.pdf and scan_0000.pdf already exist, the loop ends at scan_0001.pdf. The
+            ' extension is found in any case, so SCAN.PDF gives SCAN_0000.pdf.
+            Dim strPtf As String = Replace(strPDFFilename, ".pdf", "_" + iCounter.ToString().PadLeft(4, "0"c) + ".pdf", Compare:=CompareMethod.Text)
             If File.Exists(strPDFFilename) Then
                 While File.Exists(strPtf)
                     iCounter = iCounter + 1
-                    strPtf = strPDFFilename.Replace(".pdf", "_" + iCounter.ToString().PadLeft(4, "0"c) + ".pdf")
+                    strPtf = Replace(strPDFFilename, ".pdf", "_" + iCounter.ToString().PadLeft(4, "0"c) + ".pdf", Compare:=CompareMethod.Text)
                 End While
                 strPDFFilename = strPtf
             End If

@@ -40,6 +40,10 @@ Public Class ctrlAirlineKeyboard
         m_strLockAirlineCode = strAirlineCode
 
         '' delete all present buttons
+        For Each aButton As ctrlAirlineKeyboardButton In FlowLayoutPanel1.Controls.OfType(Of ctrlAirlineKeyboardButton).ToList()
+            If aButton.PictureBox1.Image IsNot Nothing Then aButton.PictureBox1.Image.Dispose()
+            aButton.Dispose()
+        Next
         FlowLayoutPanel1.Controls.Clear()
     End Sub
 

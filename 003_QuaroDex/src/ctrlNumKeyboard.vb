@@ -72,17 +72,19 @@ Public Class ctrlNumKeyboard
     End Sub
 
     ''' <summary>
-    ''' Enter and Space move focus to the field that still needs input. This is the serial field
-    ''' once the prefix has three characters. Returning True keeps the keys from reaching default
-    ''' dialog handling.
+    ''' Enter and Space move focus and keypad input to the field that still needs input. This is
+    ''' the serial field once the prefix has three characters. Returning True keeps the keys from
+    ''' reaching default dialog handling.
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean  '2018-12-12
         Select Case keyData
             Case Keys.Enter, Keys.Space
                 If g_textbox_left.Text.Length = 3 Then
                     g_textbox_right.Focus()
+                    m_iTextboxActive = 1
                 Else
                     g_textbox_left.Focus()
+                    m_iTextboxActive = 0
                 End If
 
                 Return True
@@ -337,9 +339,9 @@ Public Class ctrlNumKeyboard
 
         Dim iLeft, iRight As Integer
 
-        ' Only a full eight-character serial is checked. Any other length leaves the field grey,
-        ' and grey never enables Enter.
-        If (strText.Length = 8) Then
+        ' Only a full eight-digit serial is checked. Any other length, or a serial with a character
+        ' that is not a digit, leaves the field grey, and grey never enables Enter.
+        If strText Like "########" Then
             iLeft = strText.Substring(0, 7)
             iRight = strText.Substring(7, 1)
 

@@ -123,6 +123,7 @@ Public Class CrlImageList
         frm.ButtonCancel.Text = GetText("AskCancelButton", "No")
         frm.Label1.Text = GetText("AskLabel", "Delete Scan ?")
         Dim res As DialogResult = frm.ShowDialog()
+        frm.Dispose()
         If res <> DialogResult.OK Then
             Return False
         End If
@@ -131,6 +132,7 @@ Public Class CrlImageList
             Dim pb As PictureBox = scanPanel.Controls(0)
             If pb.Tag = index Then
 
+                pb.Image.Dispose()
                 pb.Image = Nothing
                 tempList.Add(scanPanel)
                 Exit For
@@ -138,6 +140,7 @@ Public Class CrlImageList
         Next
         For Each scanPanel As Panel In tempList
             FL_MAIN.Controls.Remove(scanPanel)
+            scanPanel.Dispose()
         Next
         Dim i As Integer = 0
         ' Renumber in display order so the tags stay 0..n-1 with no gaps.

@@ -1216,11 +1216,29 @@ namespace SC_MVCAM1Lib
         }
 
         /// <summary>
-        /// Only suppresses finalization. Connections made through the add methods are ended only by
-        /// the matching remove methods.
+        /// Ends every connection that the add methods made and still stand, releases the connection
+        /// point as the last remove does, and suppresses finalization.
         /// </summary>
         public void Dispose()
         {
+            Monitor.Enter(this);
+            try
+            {
+                if (this.m_ConnectionPoint != null)
+                {
+                    foreach (_DSC_MVCam1Events_SinkHelper helper in this.m_aEventSinkHelpers)
+                    {
+                        this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                    }
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                    this.m_ConnectionPoint = null;
+                    this.m_aEventSinkHelpers = null;
+                }
+            }
+            finally
+            {
+                Monitor.Exit(this);
+            }
             GC.SuppressFinalize(this);
         }
     }
