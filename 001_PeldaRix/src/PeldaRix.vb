@@ -483,13 +483,10 @@ Public Class PeldaRix
     End Function
 
     Private Function ReplaceCharAtPosition(ByVal strSource As String, ByVal strNewChar As String, ByVal iPosition As Integer) As String
-        Dim result As String = ""
-
         Dim sb As New Text.StringBuilder(strSource)
         sb(iPosition) = CChar(strNewChar)
-        result = sb.ToString()
 
-        Return result
+        Return sb.ToString()
     End Function
 
     ''' <summary>
@@ -500,11 +497,10 @@ Public Class PeldaRix
         Dim result As Boolean = False
 
         If strSource.Length = 8 Then
-            Dim sn_int As Integer = CInt(strSource.Substring(0, 7))
-            Dim csid As Integer = CInt(strSource.Substring(7, 1))
+            Dim iSerial As Integer = CInt(strSource.Substring(0, 7))
+            Dim iCheckDigit As Integer = CInt(strSource.Substring(7, 1))
 
-            'div 7 csid==div(sn)
-            If sn_int Mod 7 = csid Then
+            If iSerial Mod 7 = iCheckDigit Then
                 result = True
             End If
         End If

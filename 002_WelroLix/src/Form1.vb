@@ -160,10 +160,10 @@ Public Class Form1
 
         ' This one-shot timer runs HandleTimer once the message loop is running after Load has
         ' returned, so the image box is created after loading has finished.
-        Dim oSpeicherntimer As New Timer
-        oSpeicherntimer.Interval = 100
-        AddHandler oSpeicherntimer.Tick, AddressOf HandleTimer
-        oSpeicherntimer.Enabled = True
+        Dim oSetupTimer As New Timer
+        oSetupTimer.Interval = 100
+        AddHandler oSetupTimer.Tick, AddressOf HandleTimer
+        oSetupTimer.Enabled = True
 
 
         PeldaRix1 = New PeldaRix.PeldaRix
@@ -191,11 +191,11 @@ Public Class Form1
         Me.Label1.Padding = New Padding(10, 0, 0, 0)
 
         Using oBitmap As New Bitmap(200, 10)
-            Dim leftColor As Point
-            Dim rightColor As Point
-            leftColor = New Point(0, 0)
-            rightColor = New Point(200, 10)
-            Dim linearBrush As New LinearGradientBrush(leftColor, rightColor, System.Drawing.Color.FromArgb(255, 9, 74, 178), System.Drawing.Color.FromArgb(255, 10, 111, 220))
+            Dim leftPoint As Point
+            Dim rightPoint As Point
+            leftPoint = New Point(0, 0)
+            rightPoint = New Point(200, 10)
+            Dim linearBrush As New LinearGradientBrush(leftPoint, rightPoint, System.Drawing.Color.FromArgb(255, 9, 74, 178), System.Drawing.Color.FromArgb(255, 10, 111, 220))
             Using bmGraphics As Graphics = Graphics.FromImage(oBitmap)
                 bmGraphics.FillRectangle(linearBrush, New Rectangle(0, 0, 200, 10))
             End Using
@@ -418,7 +418,7 @@ Public Class Form1
         ' starts at -1, so any counter of 0 or more qualifies the first time.
         If m_iAutoscanStatus = 1 AndAlso status = 1 And iObjCounter > m_iAutoscan_LastObjCounter Then
             m_iAutoscan_LastObjCounter = iObjCounter
-            m_LandatorImageBox.TiggerScanToBuffer()
+            m_LandatorImageBox.TriggerScanToBuffer()
         End If
     End Sub
 

@@ -197,23 +197,21 @@ Public Class QuaroDex
 
     Private Sub CtrlNumKeyboard1_ValidateLeftTextbox(ByVal strText As String, ByRef bVerifyOK As Boolean, ByRef aBitmap As Bitmap) Handles CtrlNumKeyboard1.ValidateLeftTextbox
 
-        Dim strName2 As String
-        Dim strCode2 As String
+        Dim strCode As String
+        Dim strName As String
         Dim strLabel As String
         Dim aBitmap2 As Bitmap
 
         For i As Integer = 0 To m_AirlineData.Count - 1
-            strName2 = ""
-            strCode2 = ""
+            strCode = ""
+            strName = ""
             strLabel = ""
             aBitmap2 = Nothing
-            ' strName2 takes the slot that the other lookups pass as the code, so the left textbox
-            ' text is matched against that slot.
-            m_AirlineData.GetEntry(i, strName2, strCode2, strLabel, aBitmap2)
+            m_AirlineData.GetEntry(i, strCode, strName, strLabel, aBitmap2)
 
             ' Only a match sets bVerifyOK; with no match the caller's value and bitmap are left as
             ' they were.
-            If strName2 = strText Then
+            If strCode = strText Then
                 bVerifyOK = True
                 aBitmap = aBitmap2
                 Exit For

@@ -29,7 +29,7 @@ Public Class clsSaveToPdf
             End Try
         Next
 
-        Dim aListOfTiffFiles As New List(Of String)
+        Dim aListOfJpgFiles As New List(Of String)
 
         Dim iCnt As Integer = 1
         ' Names use an 8-digit counter starting at 1, so page 12 becomes
@@ -42,7 +42,7 @@ Public Class clsSaveToPdf
                 aBitmap.SetResolution(300, 300)
                 ' This changes the resolution of the caller's bitmap, not of a copy.
                 aBitmap.Save(strTargetName, ImageFormat.Jpeg)
-                aListOfTiffFiles.Add(strTargetName)
+                aListOfJpgFiles.Add(strTargetName)
             Catch ex As Exception
                 '' in case of any error, leave immediately
                 iReturnCode = -2
@@ -60,7 +60,7 @@ Public Class clsSaveToPdf
             '' set the task
             m_clsPDF.Task = "multimergefromtiffandprint"
             '' add all JPG files
-            For Each strFile As String In aListOfTiffFiles
+            For Each strFile As String In aListOfJpgFiles
                 m_clsPDF.AddFile(strFile)
             Next
 
@@ -71,7 +71,7 @@ Public Class clsSaveToPdf
             m_clsPDF.AddOption("0")                 '' first page
             ' Options are positional and page indexes start at 0, so three images give first page
             ' 0 and last page 2.
-            m_clsPDF.AddOption((aListOfTiffFiles.Count - 1).ToString)	'' last page
+            m_clsPDF.AddOption((aListOfJpgFiles.Count - 1).ToString)	'' last page
             m_clsPDF.AddOption("1")	'' copies
 
             '' save the job and get it path
@@ -88,7 +88,7 @@ Public Class clsSaveToPdf
             End If
             ' Temp images are deleted whether or not the job succeeded. The job folder is kept
             ' when it failed.
-            For Each strFile As String In aListOfTiffFiles
+            For Each strFile As String In aListOfJpgFiles
                 If (File.Exists(strFile) = True) Then
                     Try
                         File.Delete(strFile)
@@ -120,7 +120,6 @@ End_Label:
         Dim aListOfTiffFiles As New List(Of String)
 
         Dim iCnt As Integer = 1
-        Dim aLibTiff As New clsLibTiffNet
         For Each aMemoryStream As MemoryStream In aListOfBitmaps
             Dim aBitmap As Bitmap = Nothing
             '' construct the target file name

@@ -8,7 +8,7 @@ Imports System.IO
 ''' </summary>
 Public Class SendMailData
     Private m_strSMTPServer As String = ""
-    Private m_iSMTPPort As String = 0
+    Private m_iSMTPPort As Integer = 0
     Private m_bUseSSL As Boolean = False
     Private m_strSMTPUsername As String = ""
     Private m_strSMTPUserPassword As String = ""
@@ -175,33 +175,33 @@ Public Class clsSendMail
 
             ' Disposing the message also disposes its attachments, which releases the open file
             ' handles.
-            Using strEMail As MailMessage = New MailMessage()
+            Using aMailMessage As MailMessage = New MailMessage()
                 Dim aMailSender As MailAddress = New MailAddress(aMailData.MailSender)
-                strEMail.From = aMailSender
-                strEMail.Subject = aMailData.MailSubject
-                strEMail.Body = aMailData.MailBody
+                aMailMessage.From = aMailSender
+                aMailMessage.Subject = aMailData.MailSubject
+                aMailMessage.Body = aMailData.MailBody
                 '' add all attachements
                 For iCnt = 0 To aMailData.GetAttachmentCount() - 1
                     ' Missing files are skipped without notice, and the mail is still sent without
                     ' them.
                     If (File.Exists(aMailData.GetAttachment(iCnt)) = True) Then
                         Dim aAttachment As Attachment = New Attachment(aMailData.GetAttachment(iCnt))
-                        strEMail.Attachments.Add(aAttachment)
+                        aMailMessage.Attachments.Add(aAttachment)
                     End If
                 Next
 
 
                 '' add the recipient
-                strEMail.[To].Add(aMailData.MailAddress)
+                aMailMessage.[To].Add(aMailData.MailAddress)
 
                 '' CC adressee present ?
                 If (aMailData.MailCC.Trim().Length > 0) Then
                     ' A CC made only of spaces counts as no CC.
-                    strEMail.CC.Add(aMailData.MailCC.Trim())
+                    aMailMessage.CC.Add(aMailData.MailCC.Trim())
                 End If
 
                 Try
-                    smtpServer.Send(strEMail)
+                    smtpServer.Send(aMailMessage)
                     iReturnCode = 0
                 Catch e As SmtpException
                     '' something went wrong

@@ -23,7 +23,7 @@ Public Class ctrlAirlineKeyboard
         '' we have to call the next line, otherwise the scrolling functionality will not be triggered
         '' but it needs a scroll bar
         ShowScrollBar(FlowLayoutPanel1.Handle(), SB_VERT, True)
-        Me.BackColor = Color.FromArgb(CInt(CByte(255)), CInt(CByte(220)), CInt(CByte(230)), CInt(CByte(244)))
+        Me.BackColor = Color.FromArgb(255, 220, 230, 244)
 
         '' Clear all
         m_bAirlineLocked = False
@@ -74,13 +74,13 @@ Public Class ctrlAirlineKeyboard
                     ' Only the first three characters are compared, e.g. "ABC123" matches a button
                     ' labelled "ABC". A match changes the border only, not the back colour.
                     If aButton.Label1.Text = strText.Substring(0, 3) Then
-                        aButton.SetBorderColor(Color.FromArgb(CType((9), Byte), CType((89), Byte), CType((195), Byte)))
+                        aButton.SetBorderColor(Color.FromArgb(9, 89, 195))
                     Else
                         '' mark all othe buttons as unhightlighted
-                        aButton.SetBackColor(Color.FromArgb(CType((240), Byte), CType((240), Byte), CType((240), Byte)))
+                        aButton.SetBackColor(Color.FromArgb(240, 240, 240))
                     End If
                 Else
-                    aButton.SetBackColor(Color.FromArgb(CType((240), Byte), CType((240), Byte), CType((240), Byte)))
+                    aButton.SetBackColor(Color.FromArgb(240, 240, 240))
                 End If
             End If
         Next

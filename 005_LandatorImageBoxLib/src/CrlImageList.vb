@@ -73,7 +73,7 @@ Public Class CrlImageList
     Private WithEvents mTouchDownTimer As New System.Windows.Forms.Timer
 
     Dim mTouchDownCounter As Integer = 0
-    Dim mCurrentIntex As Integer = 0
+    Dim mCurrentIndex As Integer = 0
     Private Sub ClearHighlight()
 
         For Each item As Control In FL_MAIN.Controls
@@ -86,7 +86,7 @@ Public Class CrlImageList
         ClearHighlight()
         Dim pb As PictureBox = sender
         pb.Parent.BackColor = Color.Blue
-        mCurrentIntex = pb.Tag
+        mCurrentIndex = pb.Tag
         ' Releasing capture lets MouseLeave fire when the finger slides off, which cancels the
         ' long press.
         pb.Capture = False
@@ -107,7 +107,7 @@ Public Class CrlImageList
     Public Sub HandleTouchDownTimer() Handles mTouchDownTimer.Tick
         mTouchDownTimer.Stop()
         If mTouchDownCounter > delete_time Then
-            MarkScanForDelete(mCurrentIntex)
+            MarkScanForDelete(mCurrentIndex)
             Return
         End If
 
@@ -157,7 +157,7 @@ Public Class CrlImageList
     Private Sub HandlePbUp(sender As Object, e As MouseEventArgs)
         If mTouchDownCounter > delete_time Then
             'delete
-            If Not DeleteScan(mCurrentIntex) Then
+            If Not DeleteScan(mCurrentIndex) Then
                 ClearHighlight()
                 Dim pb As PictureBox = sender
                 pb.Parent.BackColor = Color.Blue

@@ -481,7 +481,7 @@ Public Class CrlLandatorImageBox
     '
     'Trigger new scan on new box, e.g. bag is detected
     '
-    Public Sub TiggerScanToBuffer()
+    Public Sub TriggerScanToBuffer()
         ' Each call creates a Windows Forms timer that fires after 500 ms on the UI thread. The
         ' handler disables it before scanning, so it fires only once.
         Dim t As New Timer()
@@ -530,11 +530,10 @@ Public Class CrlLandatorImageBox
             Case 2
                 iSaveAddParam = 103
         End Select
-        CamControl.SetSaveDPI(300)
+        CamControl.SetSaveDPI(iSaveDPI)
         CamControl.SetSaveColorMode(iSaveColorMode)
         CamControl.SetSaveAddParam(iSaveAddParam)
         '
-        Dim strFPNTiff As String = "test.tiff"
         CamControl.GetLastFrameExt("c:\temp\test.tiff", 1)
         mScanActive = False
     End Sub
