@@ -120,6 +120,10 @@ Public Class Form1Tests
     ''' </summary>
     Private Sub ScanAndSave(ByVal strDigits As String)
         ImageBox().TriggerScan()
+        Save(strDigits)
+    End Sub
+
+    Private Sub Save(ByVal strDigits As String)
         AnswerDialog(Of MetroFramework.Forms.MetroForm)(Sub(aInput)
                                                             For Each c As Char In strDigits
                                                                 Raise(aInput, "OnKeyUp", New KeyEventArgs(Keys.D0 + (AscW(c) - AscW("0"c))))
@@ -189,6 +193,19 @@ Public Class Form1Tests
 
         Assert.Matches("^DG_057-12345675_\d{8}_\d{6}\.pdf$", Path.GetFileName(Assert.Single(Directory.GetFiles(strTarget))))
         Assert.Equal("[Air France] Datei wurde erfolgreich gespeichert.", StatusText())
+    End Sub
+
+    <Fact>
+    Public Sub SpeichernWithoutAScannedPageReportsTheErrorAndSavesNothing()
+        Dim strTarget As String = NewFolder()
+        Dim aSettings As New clsProgramData With {.TargetPath = strTarget}
+        aSettings.WriteToXML()
+        StartForm1()
+
+        Save("02012345675")
+
+        Assert.Equal("Fehler beim Speichern. Datei wurde nicht gespeichert.", StatusText())
+        Assert.Empty(Directory.GetFiles(strTarget))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -1,6 +1,6 @@
 ' Stand-in for scpdf.exe, the PDF tool that QuaroDex's clsPdfTask starts with a job folder. It reads
 ' the job's job.xml, merges the job's image files into a PDF with PDFsharp, one page each, and writes
-' ErrorCode ("0" when it worked) and ErrorDescription back into job.xml.
+' ErrorCode ("0" when it worked) and ErrorDescription back into job.xml. A failed task writes no PDF.
 '   multimergefromtiff          all Files, into TargetFolder\TargetFilename
 '   multimergefromtiffandprint  Files from Option 1 to Option 2, Option 3 copies, for the printer of
 '                               Option 0. A printer is a device: this stand-in "prints" by writing
@@ -77,7 +77,11 @@ Module scpdf
                     End Using
                 End Using
             Next
-            aPdf.Save(strPdfFile)
+            ' Saved in memory first: a failed save, such as one with no pages, leaves no file.
+            Using msPdf As New MemoryStream
+                aPdf.Save(msPdf)
+                File.WriteAllBytes(strPdfFile, msPdf.ToArray())
+            End Using
         End Using
     End Sub
 End Module
